@@ -106,7 +106,7 @@ Partial Public Class admin_powershellscripts_validation_testscript
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Title As Global.System.Web.UI.WebControls.TextBox
+    Protected Shadows Title As Global.System.Web.UI.WebControls.TextBox
 
     '''<summary>
     '''TitleDiv control.

@@ -311,7 +311,7 @@ Partial Class admin_powershellscripts_validation_testscript
 
             Results.Text = Results.Text & RunPowerShellScript(Contents)
         ElseIf Hosts.Text <> "" Then
-            Dim Lines As String() = Hosts.Text.Split(ControlChars.Lf)
+            Dim Lines As String() = Hosts.Text.Replace(ControlChars.Cr, "").Split(ControlChars.Lf)
             Dim Line As String
 
             For Each Line In Lines
