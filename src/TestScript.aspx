@@ -72,8 +72,8 @@
         <div id="PrivilegedAccountPassPhraseDiv" runat="server" class="field"><span>Privileged Account Pass Phrase</span><asp:TextBox ID="PassPhrase" runat="server" /></div>
         <div id="PrivilegedAccountPrivKeyDiv" runat="server" class="field"><span>Privileged Account Private Key</span><asp:TextBox ID="PrivateKey" runat="server" TextMode="MultiLine" /></div>
 
-        <telerik:RadAjaxPanel ID="MainPanel" runat="server">
-            <div id="OutputDiv" runat="server">
+        <div id="OutputDiv" runat="server">
+            <telerik:RadAjaxPanel ID="MainPanel" runat="server">
                 <asp:Label ID="PermissionLabel" runat="server" CssClass="permission" Visible="false" />
                 <p>
                     <asp:LinkButton ID="RunScriptButton" runat="server" CssClass="stLink2" Text="Run Script" OnClientClick="copyScript(); showLoadingImage();" />
@@ -82,11 +82,11 @@
                     <asp:LinkButton ID="CancelButton" runat="server" CssClass="stLink2" Text="Cancel" OnClientClick="window.close(); return false;" />
                     <asp:Image ID="Image2" runat="server" AlternateText="Running script..." style="display: none" />
                 </p>
-                <div id="ResultsDiv" runat="server">
-                    <asp:TextBox ID="Results" runat="server" TextMode="MultiLine" Rows="15" Width="100%" Text="Waiting for script to be run..." />
-                </div>
+            </telerik:RadAjaxPanel>
+            <div id="ResultsDiv" runat="server">
+                <asp:TextBox ID="Results" runat="server" TextMode="MultiLine" Rows="15" Width="100%" Text="Waiting for script to be run..." />
             </div>
-        </telerik:RadAjaxPanel>
+        </div>
     </form>
 </body>
 </html>

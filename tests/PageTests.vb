@@ -40,7 +40,7 @@ Public Class PageTests
     Public Sub ClearResultsPutsBackTheWaitingText()
         Page.Open("1")
         Page.Post("ClearResultsButton", "Results", "old output")
-        Assert.Equal("Waiting for script to be run...", Page.Results.Trim())
+        Assert.Equal("Waiting for script to be run...", Page.Results)
     End Sub
 
     <Fact>

@@ -112,7 +112,7 @@ Public Class Browser
 
     Public ReadOnly Property Results As String
         Get
-            Return Web.HttpUtility.HtmlDecode(Regex.Match(Html, "name=""Results""[^>]*>(.*?)</textarea>", RegexOptions.Singleline).Groups(1).Value)
+            Return Web.HttpUtility.HtmlDecode(Regex.Match(Html, "name=""Results""[^>]*>\r?\n?(.*?)</textarea>", RegexOptions.Singleline).Groups(1).Value)
         End Get
     End Property
 End Class
