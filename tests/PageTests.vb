@@ -73,12 +73,12 @@ Public Class PageTests
     <Fact>
     Public Sub SaveStoresTheNewNameAndScriptAndClosesTheWindow()
         Page.Open("1")
-        Page.Post("SaveButton", "ScriptName", "Saved Script", "HiddenScript", "Write-Output 'saved'")
+        Page.Post("SaveButton", "ScriptName", "Saved Script", "HiddenScript", "Write-Output '<saved>'")
         Assert.Contains("CloseWindow('Reset Script Successfully Saved');", Page.Html)
 
         Page.Open("1")
         Assert.Contains("value=""Saved Script""", Page.Html)
-        Assert.Contains(">Write-Output &#39;saved&#39;</div>", Page.Html)
+        Assert.Contains(">Write-Output &#39;&lt;saved&gt;&#39;</div>", Page.Html)
     End Sub
 
     <Fact>

@@ -29,10 +29,10 @@ Public Class Site
         Server = Process.Start(New ProcessStartInfo("bash", $"""{Repo}/start.sh"" {Port} ""{Root}""") With {.UseShellExecute = False})
 
         Dim Ready As DateTime = DateTime.Now.AddMinutes(5)
-        Do
+        Do Until DateTime.Now > Ready
             Try
                 If New Browser(Me).Open(1).StatusCode = Net.HttpStatusCode.OK Then Exit Do
-            Catch ex As Exception When DateTime.Now < Ready
+            Catch ex As Exception
             End Try
             Threading.Thread.Sleep(1000)
         Loop
@@ -85,7 +85,8 @@ Public Class Browser
         Return Read(Client.GetAsync(Url).Result)
     End Function
 
-    ' Posts back for that control, the editor's script copied into HiddenScript as the page's script does, with the fields given as name, value pairs in place of the rendered ones.
+    ' Posts back for that control, with the editor's script copied into HiddenScript as the page's script does,
+    ' and the fields given as name, value pairs in place of the rendered ones.
     Public Function Post(ByVal EventTarget As String, ParamArray Fields As String()) As HttpResponseMessage
         Dim Form As New Dictionary(Of String, String)
         For Each Tag As Match In Regex.Matches(Html, "<input [^>]*>")
