@@ -56,8 +56,7 @@ Namespace System.Management.Automation.Runspaces
         Public ReadOnly Property Commands As New CommandCollection
 
         Public Function Invoke() As Collection(Of PSObject)
-            Dim code As String = "$PSStyle.OutputRendering = 'PlainText'" & vbLf &
-                "try { [Console]::Out.Write((" & String.Join(" | ", Commands.Parts) & ")) }" & vbLf &
+            Dim code As String = "try { [Console]::Out.Write((" & String.Join(" | ", Commands.Parts) & ")) }" & vbLf &
                 "catch { [Console]::Out.Write($_.Exception.Message); exit 1 }"
             Dim info As New Diagnostics.ProcessStartInfo("pwsh", "-NoProfile -NonInteractive -EncodedCommand " &
                 Convert.ToBase64String(Text.Encoding.Unicode.GetBytes(code)))
