@@ -111,7 +111,7 @@ Partial Class admin_powershellscripts_validation_testscript
             GenericField1Div.Visible = True
             GenericField1Label.Text = "LoginID"
             MaxRows = MaxRows + 1
-        ElseIf ScriptContents.ToLower.Contains("-genericfield1") Then
+        ElseIf ScriptContents.ToLower.Replace("-genericfield10", "").Contains("-genericfield1") Then
             GenericField1Div.Visible = True
             GenericField1Label.Text = "Generic Field 1"
             MaxRows = MaxRows + 1
@@ -273,6 +273,14 @@ Partial Class admin_powershellscripts_validation_testscript
     Protected Sub SaveButton_Click(sender As Object, e As System.EventArgs) Handles SaveButton.Click
 
         Dim strScript As String
+
+        If Passwordstate.SecurityAdmin.QueryIfSecurityAdminRole("PS PowerShell Scripts") = False Then
+            Response.Redirect("/error/nonsecurityadmin.aspx", True)
+        End If
+
+        If Session("PassiveNode") = True Then
+            Exit Sub
+        End If
 
         Dim Inbuilt As Boolean = False
         Dim dt As DataTable = Passwordstate.Script.QueryValidationScripts(Request.QueryString("ScriptID"), False, False, False)

@@ -49,10 +49,15 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub AUserWithoutTheRoleIsSentAwayOnOpeningAndOnRun()
+    Public Sub AUserWithoutTheRoleIsSentAwayOnOpeningOnRunAndOnSave()
         Page.Open("1")
+        Dim Saving As New Browser(Site)
+        Saving.Open("1")
         Site.WriteData("<Role>PS PowerShell Scripts</Role>", "<Role>Other</Role>")
+        Dim Stored As String = File.ReadAllText(Site.DataFile)
         Assert.EndsWith("/error/nonsecurityadmin.aspx", Page.Post("RunScriptButton").Headers.Location.ToString())
+        Assert.EndsWith("/error/nonsecurityadmin.aspx", Saving.Post("SaveButton", "ScriptName", "Changed").Headers.Location.ToString())
+        Assert.Equal(Stored, File.ReadAllText(Site.DataFile))
         Assert.EndsWith("/error/nonsecurityadmin.aspx", New Browser(Site).Open("1").Headers.Location.ToString())
     End Sub
 
@@ -84,7 +89,7 @@ Public Class PageTests
     <Fact>
     Public Sub RunExecutesTheScriptOncePerHostWithTheFieldsAndSessionValuesPutIn()
         Page.Open("1")
-        Page.Post("RunScriptButton", "Hosts", "web01" & vbCrLf & "web02" & vbCrLf, "Title", "Mail", "Port", "2222", "GenericField1", "login1")
+        Page.Post("RunScriptButton", "Hosts", "web01" & vbCrLf & vbCrLf & "web02" & vbCrLf, "Title", "Mail", "Port", "2222", "GenericField1", "login1")
         Assert.Equal(2, Regex.Matches(Page.Results, "Executing").Count)
         For Each HostName As String In {"web01", "web02"}
             Assert.Contains("Executing for Host '" & HostName & "' at", Page.Results)
