@@ -33,7 +33,7 @@ Partial Class admin_powershellscripts_validation_testscript
         dt = Passwordstate.Script.QueryValidationScripts(Request.QueryString("ScriptID"), False, False, False)
 
         If dt.Rows.Count = 0 Then
-            Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString
+            Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name
             Response.Redirect("/error/recordnotfound.aspx", False)
         Else
             For Each dr As DataRow In dt.Rows
@@ -300,7 +300,7 @@ Partial Class admin_powershellscripts_validation_testscript
         Passwordstate.Script.UpdatePasswordValidationScript(CInt(Request.QueryString("ScriptID")), ScriptName.Text, "", HiddenScript.InnerText, True)
 
         strScript = "CloseWindow('Reset Script Successfully Saved');"
-        ScriptManager.RegisterStartupScript(CType(Me, Page), Me.GetType(), "OpenWindow", strScript.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "OpenWindow", strScript, True)
 
     End Sub
 
@@ -341,7 +341,7 @@ Partial Class admin_powershellscripts_validation_testscript
         End If
 
         strScript = "hideLoadingImage();"
-        ScriptManager.RegisterStartupScript(CType(Me, Page), Me.GetType(), "myJavaScript", strScript.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "myJavaScript", strScript, True)
 
     End Sub
 
@@ -368,7 +368,7 @@ Partial Class admin_powershellscripts_validation_testscript
                 Next
             End Using
         Catch ex As Exception
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
 
         Return sbCode.ToString
@@ -391,51 +391,51 @@ Partial Class admin_powershellscripts_validation_testscript
         Dim ResultScript As String = Script
 
         ResultScript = Replace(ResultScript, "[HostName]", HostName)
-        ResultScript = Replace(ResultScript, "[SQLInstanceName]", Me.InstanceName.Text.ToString)
-        ResultScript = Replace(ResultScript, "[ServiceName]", Me.ServiceName.Text.ToString)
-        ResultScript = Replace(ResultScript, "[DatabasePort]", Me.SQLPort.Text.ToString)
-        ResultScript = Replace(ResultScript, "[RemoteConnectionPort]", Me.Port.Text.ToString)
-        ResultScript = Replace(ResultScript, "[Title]", Me.Title.Text.ToString)
-        ResultScript = Replace(ResultScript, "[URL]", Me.URL.Text.ToString)
-        ResultScript = Replace(ResultScript, "[FQDN]", Me.FQDN.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField1]", Me.GenericField1.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField2]", Me.GenericField2.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField3]", Me.GenericField3.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField4]", Me.GenericField4.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField5]", Me.GenericField5.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField6]", Me.GenericField6.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField7]", Me.GenericField7.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField8]", Me.GenericField8.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField9]", Me.GenericField9.Text.ToString)
-        ResultScript = Replace(ResultScript, "[GenericField10]", Me.GenericField10.Text.ToString)
+        ResultScript = Replace(ResultScript, "[SQLInstanceName]", Me.InstanceName.Text)
+        ResultScript = Replace(ResultScript, "[ServiceName]", Me.ServiceName.Text)
+        ResultScript = Replace(ResultScript, "[DatabasePort]", Me.SQLPort.Text)
+        ResultScript = Replace(ResultScript, "[RemoteConnectionPort]", Me.Port.Text)
+        ResultScript = Replace(ResultScript, "[Title]", Me.Title.Text)
+        ResultScript = Replace(ResultScript, "[URL]", Me.URL.Text)
+        ResultScript = Replace(ResultScript, "[FQDN]", Me.FQDN.Text)
+        ResultScript = Replace(ResultScript, "[GenericField1]", Me.GenericField1.Text)
+        ResultScript = Replace(ResultScript, "[GenericField2]", Me.GenericField2.Text)
+        ResultScript = Replace(ResultScript, "[GenericField3]", Me.GenericField3.Text)
+        ResultScript = Replace(ResultScript, "[GenericField4]", Me.GenericField4.Text)
+        ResultScript = Replace(ResultScript, "[GenericField5]", Me.GenericField5.Text)
+        ResultScript = Replace(ResultScript, "[GenericField6]", Me.GenericField6.Text)
+        ResultScript = Replace(ResultScript, "[GenericField7]", Me.GenericField7.Text)
+        ResultScript = Replace(ResultScript, "[GenericField8]", Me.GenericField8.Text)
+        ResultScript = Replace(ResultScript, "[GenericField9]", Me.GenericField9.Text)
+        ResultScript = Replace(ResultScript, "[GenericField10]", Me.GenericField10.Text)
 
         If ServiceNameDiv.Visible Then
-            ResultScript = Replace(ResultScript, "[DependencyName]", Me.ServiceName.Text.ToString.Replace("'", "''"))
+            ResultScript = Replace(ResultScript, "[DependencyName]", Me.ServiceName.Text.Replace("'", "''"))
         End If
 
         If ApplicationPoolNameDiv.Visible Then
-            ResultScript = Replace(ResultScript, "[DependencyName]", Me.ApplicationPoolName.Text.ToString.Replace("'", "''"))
+            ResultScript = Replace(ResultScript, "[DependencyName]", Me.ApplicationPoolName.Text.Replace("'", "''"))
         End If
 
         If TaskNameDiv.Visible Then
-            ResultScript = Replace(ResultScript, "[DependencyName]", Me.TaskName.Text.ToString.Replace("'", "''"))
+            ResultScript = Replace(ResultScript, "[DependencyName]", Me.TaskName.Text.Replace("'", "''"))
         End If
 
         If COMPlusNameDiv.Visible Then
-            ResultScript = Replace(ResultScript, "[DependencyName]", Me.COMPlusName.Text.ToString.Replace("'", "''"))
+            ResultScript = Replace(ResultScript, "[DependencyName]", Me.COMPlusName.Text.Replace("'", "''"))
         End If
 
         ResultScript = Replace(ResultScript, "[PasswordstateBinFolderPath]", PasswordstateBinFolderPath)
         ResultScript = Replace(ResultScript, "[OperatingSystem]", OperatingSystems.SelectedValue)
 
-        ResultScript = Replace(ResultScript, "[PrivilegedAccountUserName]", Me.PrivilegedAccountUserName.Text.ToString.Replace("'", "''"))
-        ResultScript = Replace(ResultScript, "[PrivilegedAccountPassword]", Me.PrivilegedAccountPassword.Text.ToString.Replace("'", "''"))
+        ResultScript = Replace(ResultScript, "[PrivilegedAccountUserName]", Me.PrivilegedAccountUserName.Text.Replace("'", "''"))
+        ResultScript = Replace(ResultScript, "[PrivilegedAccountPassword]", Me.PrivilegedAccountPassword.Text.Replace("'", "''"))
 
         ResultScript = Replace(ResultScript, "[KeyType]", KeyType.SelectedValue)
         ResultScript = Replace(ResultScript, "[PrivilegedAccountPassPhrase]", Me.PassPhrase.Text.Replace("'", "''"))
         ResultScript = Replace(ResultScript, "[PrivilegedAccountPrivateKey]", Me.PrivateKey.Text.Replace("'", "''"))
 
-        ResultScript = Replace(ResultScript, "[UserName]", Me.Username.Text.ToString.Replace("'", "''"))
+        ResultScript = Replace(ResultScript, "[UserName]", Me.Username.Text.Replace("'", "''"))
         ResultScript = Replace(ResultScript, "[CurrentPassword]", Me.CurrentPassword.Text.Replace("'", "''"))
         ResultScript = Replace(ResultScript, "[ChilkatLicenseKey]", "CHILKAT_LICENSE_KEY_PLACEHOLDER")
         ResultScript = Replace(ResultScript, "[OpenTimeout]", System.Web.HttpContext.Current.Session("OpenTimeout"))
