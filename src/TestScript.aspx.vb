@@ -29,8 +29,7 @@ Partial Class admin_powershellscripts_validation_testscript
     End Sub
 
     Sub PopulateFields()
-        Dim dt As New DataTable
-        dt = Passwordstate.Script.QueryValidationScripts(Request.QueryString("ScriptID"), False, False, False)
+        Dim dt As DataTable = Passwordstate.Script.QueryValidationScripts(Request.QueryString("ScriptID"), False, False, False)
 
         If dt.Rows.Count = 0 Then
             Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name
@@ -272,8 +271,6 @@ Partial Class admin_powershellscripts_validation_testscript
 
     Protected Sub SaveButton_Click(sender As Object, e As System.EventArgs) Handles SaveButton.Click
 
-        Dim strScript As String
-
         If Passwordstate.SecurityAdmin.QueryIfSecurityAdminRole("PS PowerShell Scripts") = False Then
             Response.Redirect("/error/nonsecurityadmin.aspx", True)
         End If
@@ -299,13 +296,11 @@ Partial Class admin_powershellscripts_validation_testscript
 
         Passwordstate.Script.UpdatePasswordValidationScript(CInt(Request.QueryString("ScriptID")), ScriptName.Text, "", HiddenScript.InnerText, True)
 
-        strScript = "CloseWindow('Reset Script Successfully Saved');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "OpenWindow", strScript, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "OpenWindow", "CloseWindow('Reset Script Successfully Saved');", True)
 
     End Sub
 
     Protected Sub RunScriptButton_Click(sender As Object, e As System.EventArgs) Handles RunScriptButton.Click
-        Dim strScript As String
         Results.Text = ""
 
         If Passwordstate.SecurityAdmin.QueryIfSecurityAdminRole("PS PowerShell Scripts") = False Then
@@ -313,35 +308,29 @@ Partial Class admin_powershellscripts_validation_testscript
         End If
 
         If ScriptName.Text = "Validate Password for Active Directory Account" Then
-            Dim Contents As String = HiddenScript.InnerText
-            Contents = ReplaceScriptVariables(Contents, "")
+            Dim Contents As String = ReplaceScriptVariables(HiddenScript.InnerText, "")
             Results.Text = Results.Text & "Executing for 'Active Directory Account' validation at " & Passwordstate.Common.GetCurrentDateTime.ToString & "." & vbCr
 
             Results.Text = Results.Text & RunPowerShellScript(Contents)
         ElseIf Hosts.Text <> "" Then
             Dim Lines As String() = Hosts.Text.Replace(ControlChars.Cr, "").Split(ControlChars.Lf)
-            Dim Line As String
 
-            For Each Line In Lines
+            For Each Line As String In Lines
                 If Line <> "" Then
-                    Dim Contents As String = HiddenScript.InnerText
-
-                    Contents = ReplaceScriptVariables(Contents, Line)
+                    Dim Contents As String = ReplaceScriptVariables(HiddenScript.InnerText, Line)
                     Results.Text = Results.Text & "Executing for Host '" & Line & "' at " & Passwordstate.Common.GetCurrentDateTime.ToString & "." & vbCr
 
                     Results.Text = Results.Text & RunPowerShellScript(Contents)
                 End If
             Next
         Else
-            Dim Contents As String = HiddenScript.InnerText
-            Contents = ReplaceScriptVariables(Contents, "")
+            Dim Contents As String = ReplaceScriptVariables(HiddenScript.InnerText, "")
             Results.Text = Results.Text & "Executing script at " & Passwordstate.Common.GetCurrentDateTime.ToString & "." & vbCr
 
             Results.Text = Results.Text & RunPowerShellScript(Contents)
         End If
 
-        strScript = "hideLoadingImage();"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "myJavaScript", strScript, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "myJavaScript", "hideLoadingImage();", True)
 
     End Sub
 
@@ -385,9 +374,6 @@ Partial Class admin_powershellscripts_validation_testscript
     End Function
 
     Function ReplaceScriptVariables(ByVal Script As String, ByVal HostName As String) As String
-        Dim PasswordstateBinFolderPath As String
-        PasswordstateBinFolderPath = Request.PhysicalApplicationPath & "bin"
-
         Dim ResultScript As String = Script
 
         ResultScript = Replace(ResultScript, "[HostName]", HostName)
@@ -425,7 +411,7 @@ Partial Class admin_powershellscripts_validation_testscript
             ResultScript = Replace(ResultScript, "[DependencyName]", Me.COMPlusName.Text.Replace("'", "''"))
         End If
 
-        ResultScript = Replace(ResultScript, "[PasswordstateBinFolderPath]", PasswordstateBinFolderPath)
+        ResultScript = Replace(ResultScript, "[PasswordstateBinFolderPath]", Request.PhysicalApplicationPath & "bin")
         ResultScript = Replace(ResultScript, "[OperatingSystem]", OperatingSystems.SelectedValue)
 
         ResultScript = Replace(ResultScript, "[PrivilegedAccountUserName]", Me.PrivilegedAccountUserName.Text.Replace("'", "''"))
