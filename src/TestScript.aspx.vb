@@ -335,7 +335,7 @@ Partial Class admin_powershellscripts_validation_testscript
     End Sub
 
     Public Function RunPowerShellScript(ByVal scriptText As String) As String
-        Dim sbCode As New StringBuilder
+        Dim sbOutput As New StringBuilder
 
         Try
             ' create a new hosted Runspace using the default RunspaceConfiguration
@@ -353,14 +353,14 @@ Partial Class admin_powershellscripts_validation_testscript
                 runspace.Close()
 
                 For Each obj As Management.Automation.PSObject In psResults
-                    sbCode.AppendLine(obj.BaseObject.ToString() + vbCrLf)
+                    sbOutput.AppendLine(obj.BaseObject.ToString() + vbCrLf)
                 Next
             End Using
         Catch ex As Exception
             Return ex.Message
         End Try
 
-        Return sbCode.ToString
+        Return sbOutput.ToString
 
     End Function
 
